@@ -4,6 +4,7 @@ Imports System.Web.UI.HtmlControls
 Namespace ASP
     Public Class pharmacy_pharmacyhome_aspx
         Inherits Global.Pharmacy_PharmacyHome
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These shared fields are filled only by the first instance built, then reused by every
