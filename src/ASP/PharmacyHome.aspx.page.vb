@@ -95,12 +95,9 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControlContent2(ByVal ctrl As Control)
-            Dim screenField As HtmlInputHidden = __BuildControlhdnScreen()
-            Dim loadMessage As UpdateProgress
             Dim parser As IParserAccessor = ctrl
-            parser.AddParsedSubObject(screenField)
-            loadMessage = __BuildControldivLoadMessage()
-            parser.AddParsedSubObject(loadMessage)
+            parser.AddParsedSubObject(__BuildControlhdnScreen())
+            parser.AddParsedSubObject(__BuildControldivLoadMessage())
             ctrl.SetRenderMethodDelegate(New RenderMethod(AddressOf __RenderContent2))
         End Sub
 
