@@ -19,7 +19,6 @@ Namespace ASP
             Me.AppRelativeVirtualPath = "~/Pharmacy/PharmacyHome.aspx"
             If Not __initialized Then
                 __stringResource = Me.ReadStringResource()
-                ' An upper bound of 7 gives eight slots, indexes 0 to 7.
                 Dim dependencies(7) As String
                 dependencies(0) = "~/Pharmacy/PharmacyHome.aspx"
                 dependencies(1) = "~/Pharmacy/PharmacyHome.master"
@@ -105,8 +104,8 @@ Namespace ASP
             Me.WriteUTF8ResourceString(writer, 11542, 807, True)
             writer.Write(DateTime.Today.ToString("dd/MM/yyyy"))
             writer.Write("' />" & vbCrLf & "        <input type=""hidden"" id=""txtDocScreen"" />" & vbCrLf & "        <input type=""hidden"" id=""hdnClose"" />" & vbCrLf & "        <input type=""hidden"" id=""hdnPfbSlNo"" />" & vbCrLf & "        ")
-            ' Controls(0) is hdnScreen and Controls(1) is divLoadMessage, in the order they are
-            ' added below, so reordering those adds swaps where they render.
+            ' Controls(0) is hdnScreen and Controls(1) is divLoadMessage, in the order that
+            ' __BuildControlContent2 adds them.
             parameterContainer.Controls(0).RenderControl(writer)
             writer.Write(vbCrLf & "    </div>" & vbCrLf & "    <div id=""DivContent"" >" & vbCrLf & "    </div>" & vbCrLf & "    ")
             parameterContainer.Controls(1).RenderControl(writer)
